@@ -95,7 +95,7 @@ Public Class Form1
 
     Private Sub Button1_Click() Handles Button1.Click
         Button1.Enabled = False
-        Dim arr As String = WRequest("https://www.tistory.com/login/", "POST", "loginid=" & Uri.EscapeDataString(txtID.Text) & "&password=" & Uri.EscapeDataString(txtPW.Text))
+        Dim arr As String = WRequest(My.Settings.TistoryRoot & "login/", "POST", "loginid=" & Uri.EscapeDataString(txtID.Text) & "&password=" & Uri.EscapeDataString(txtPW.Text))
         Button2.Enabled = False
         cmbList.Items.Clear()
         ' The service answers a failed login by showing its login form again.
@@ -169,7 +169,7 @@ Public Class Form1
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        Dim cookies = cookieJar.GetCookies(New Uri("http://www.tistory.com"))
+        Dim cookies = cookieJar.GetCookies(New Uri(My.Settings.TistoryRoot))
 
         Dim XML As String = txtXML.Text
         ' Hex ticks give a new file name on each upload.
