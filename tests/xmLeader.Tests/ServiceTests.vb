@@ -12,13 +12,6 @@ Public Class ServiceTests
         Me.service = service
     End Sub
 
-    Private Shared Function Shown() As Form1
-        Dim form As New Form1()
-        form.Show()
-        Application.DoEvents()
-        Return form
-    End Function
-
     ''' <summary>Clicks the button and closes any message box that the click opens; returns the box's text, or Nothing.</summary>
     Private Shared Function Click(ByVal button As Button) As String
         Dim text As String = Nothing
@@ -46,7 +39,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub SigningInListsTheAccountsBlogs()
-        Using form = Shown()
+        Using form = WindowTests.Shown(Of Form1)()
             Assert.Null(SignIn(form, "demo1234"))
             Assert.Equal({service.Root & "musicbox/", service.Root & "diary/"}, form.cmbList.Items.Cast(Of String)())
             Assert.Equal(0, form.cmbList.SelectedIndex)
@@ -56,7 +49,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub AWrongPasswordShowsItsErrorAndListsNoBlog()
-        Using form = Shown()
+        Using form = WindowTests.Shown(Of Form1)()
             Assert.Contains("이메일 또는 비밀번호가 잘못되었습니다.", SignIn(form, "wrong"))
             Assert.Empty(form.cmbList.Items)
             Assert.False(form.Button2.Enabled)
@@ -65,7 +58,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub ChoosingABlogShowsTheUploadPanel()
-        Using form = Shown()
+        Using form = WindowTests.Shown(Of Form1)()
             SignIn(form, "demo1234")
             Click(form.Button2)
             Assert.True(form.pMain.Visible)
@@ -75,7 +68,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub UploadingStoresThePlaylistAndShowsItsLink()
-        Using form = Shown()
+        Using form = WindowTests.Shown(Of Form1)()
             SignIn(form, "demo1234")
             form.cmbList.SelectedIndex = 1
             Click(form.Button2)
@@ -94,7 +87,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub UploadingWithAnEndedSessionShowsTheUploadError()
-        Using form = Shown()
+        Using form = WindowTests.Shown(Of Form1)()
             SignIn(form, "demo1234")
             Click(form.Button2)
             service.Restart()
@@ -106,7 +99,7 @@ Public Class ServiceTests
 
     <Fact>
     Public Sub CopyPutsTheLinkOnTheClipboard()
-        Using form = Shown()
+        Using form = WindowTests.Shown(Of Form1)()
             form.pMain.Visible = True
             form.txtLink.Text = "http://cfs.tistory.com/custom/blog/1/2/skin/images/a.xml"
             form.Button4.PerformClick()

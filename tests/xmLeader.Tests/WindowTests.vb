@@ -22,8 +22,9 @@ Public Class WindowTests
         End Sub
     End Class
 
-    Private Shared Function Shown() As UserForm
-        Dim form As New UserForm()
+    ''' <summary>A new form of the type, shown as the program shows its main form.</summary>
+    Friend Shared Function Shown(Of T As {Form, New})() As T
+        Dim form As New T()
         form.Show()
         Application.DoEvents()
         Return form
@@ -31,7 +32,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub OpensOnTheSignInPanel()
-        Using form = Shown()
+        Using form = Shown(Of UserForm)()
             Assert.NotNull(form.BackgroundImage)
             Assert.NotNull(form.Icon)
             Assert.True(form.pLogin.Visible)
@@ -41,7 +42,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub DraggingMovesTheWindowUntilTheButtonIsReleased()
-        Using form = Shown()
+        Using form = Shown(Of UserForm)()
             form.Location = New Point(100, 100)
             form.Press(10, 10)
             form.MoveTo(30, 25)
@@ -54,7 +55,7 @@ Public Class WindowTests
 
     <Fact>
     Public Sub TheCloseAreaClosesTheWindow()
-        Dim form = Shown()
+        Dim form = Shown(Of UserForm)()
         form.ClickCloseArea()
         Assert.True(form.IsDisposed)
     End Sub
