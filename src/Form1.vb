@@ -119,7 +119,7 @@ Public Class Form1
                 ' Button2 is only enabled once at least one blog address is found.
                 Button2.Enabled = True
             Loop
-            cmbList.SelectedIndex = 0
+            If cmbList.Items.Count > 0 Then cmbList.SelectedIndex = 0
             Button1.Enabled = True
         End If
     End Sub
@@ -138,13 +138,17 @@ Public Class Form1
         hwrequest.CookieContainer = cookieJar
         hwrequest.Timeout = 60000
         hwrequest.Method = "GET"
-        Dim hwresponse As HttpWebResponse = DirectCast(hwrequest.GetResponse(), HttpWebResponse)
+        Try
+            Dim hwresponse As HttpWebResponse = DirectCast(hwrequest.GetResponse(), HttpWebResponse)
 
-        If hwresponse.StatusCode = HttpStatusCode.OK Then
-            Dim responseStream As StreamReader = New StreamReader(hwresponse.GetResponseStream)
-            fil = responseStream.ReadToEnd()
-        End If
-        hwresponse.Close()
+            If hwresponse.StatusCode = HttpStatusCode.OK Then
+                Dim responseStream As StreamReader = New StreamReader(hwresponse.GetResponseStream)
+                fil = responseStream.ReadToEnd()
+            End If
+            hwresponse.Close()
+        Catch ex As WebException
+            ' A timeout or an error status leaves fil empty, so the message below is shown.
+        End Try
 
         ' Without the skin folder URL nothing can be uploaded, so the program ends here.
         If InStr(fil, "http://cfs.tistory.com/custom/blog/") = 0 Then
@@ -231,30 +235,37 @@ Public Class Form1
         formItem = String.Format(formDataTemplate, "Upload", System.Environment.NewLine, "Submit Query")
         formItemBytes = System.Text.Encoding.UTF8.GetBytes(formItem)
         ms.Write(formItemBytes, 0, formItemBytes.Length)
-        ms.Write(beginBoundary, 0, beginBoundary.Length)
+        ' The closing boundary ends in "--".
+        Dim endBoundary As Byte() = Encoding.ASCII.GetBytes(System.Environment.NewLine & "--" & boundary & "--" & System.Environment.NewLine)
+        ms.Write(endBoundary, 0, endBoundary.Length)
 
         Dim dataLength As Long = ms.Length
         hwrequest.ContentLength = dataLength
 
 
-        Using requestStream As IO.Stream = hwrequest.GetRequestStream()
-            Dim pData As Byte() = ms.ToArray()
-            requestStream.Write(pData, 0, pData.Length)
-            requestStream.Close()
-
-        End Using
-
-
         Dim response As WebResponse = Nothing
         Dim responsedf As String = ""
-        response = hwrequest.GetResponse
-
-        Using responseRaw As IO.Stream = response.GetResponseStream()
-            Using responseReader = New IO.StreamReader(responseRaw)
-                responsedf = responseReader.ReadToEnd()
+        Try
+            Using requestStream As IO.Stream = hwrequest.GetRequestStream()
+                Dim pData As Byte() = ms.ToArray()
+                requestStream.Write(pData, 0, pData.Length)
+                requestStream.Close()
 
             End Using
-        End Using
+
+
+            response = hwrequest.GetResponse
+
+            Using responseRaw As IO.Stream = response.GetResponseStream()
+                Using responseReader = New IO.StreamReader(responseRaw)
+                    responsedf = responseReader.ReadToEnd()
+
+                End Using
+            End Using
+        Catch ex As WebException
+            MsgBox("업로드에 오류가 발생하였습니다.", MsgBoxStyle.Information, "ERROR")
+            Return
+        End Try
 
         ' Any response without "error":true counts as success. The file is then expected under the
         ' skin folder's images path.

@@ -31,7 +31,7 @@ Module Program
             Dim fields = line.Split(ControlChars.Tab)
             If line.StartsWith("#") OrElse fields.Length < 3 Then Continue For
             Passwords(fields(0)) = fields(1)
-            For Each name In fields(2).Split(","c)
+            For Each name In fields(2).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
                 Blogs.Add(New Blog With {.Name = name, .Owner = fields(0),
                           .SkinPath = "custom/blog/" & (Blogs.Count + 1) & "/" & (51000 + Blogs.Count) & "/skin/"})
             Next
@@ -119,6 +119,8 @@ Module Program
         If first < 0 Then Return "{""error"":true}"
         ' The line break after the first boundary is the one that the whole body uses.
         Dim newLine = If(body.Substring(first + boundary.Length).StartsWith(vbCrLf), vbCrLf, vbLf)
+        ' A body without its closing boundary ("--" after the boundary) is malformed.
+        If Not body.Contains(newLine & boundary & "--") Then Return "{""error"":true}"
         For Each part In body.Split({newLine & boundary}, StringSplitOptions.None)
             Dim headersEnd = part.IndexOf(newLine & newLine)
             Dim nameAt = part.IndexOf("filename=""")

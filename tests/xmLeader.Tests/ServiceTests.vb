@@ -48,6 +48,18 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub SigningInToAnAccountWithoutBlogsListsNone()
+        Using form = WindowTests.Shown(Of Form1)()
+            form.txtID.Text = "empty@example.com"
+            form.txtPW.Text = "empty1234"
+            Assert.Null(Click(form.Button1))
+            Assert.Empty(form.cmbList.Items)
+            Assert.False(form.Button2.Enabled)
+            Assert.True(form.Button1.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AWrongPasswordShowsItsErrorAndListsNoBlog()
         Using form = WindowTests.Shown(Of Form1)()
             Assert.Contains("이메일 또는 비밀번호가 잘못되었습니다.", SignIn(form, "wrong"))
@@ -94,6 +106,22 @@ Public Class ServiceTests
             form.txtXML.Text = Markers
             Assert.Contains("업로드에 오류가 발생하였습니다.", Click(form.Button3))
             Assert.Equal("", form.txtLink.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UploadingWhileTheServiceIsDownShowsTheUploadError()
+        Using form = WindowTests.Shown(Of Form1)()
+            SignIn(form, "demo1234")
+            Click(form.Button2)
+            service.Stop()
+            Try
+                form.txtXML.Text = Markers
+                Assert.Contains("업로드에 오류가 발생하였습니다.", Click(form.Button3))
+                Assert.Equal("", form.txtLink.Text)
+            Finally
+                service.Start()
+            End Try
         End Using
     End Sub
 

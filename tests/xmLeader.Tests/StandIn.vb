@@ -28,7 +28,7 @@ Public Class StandIn
         End Get
     End Property
 
-    Private Sub Start()
+    Public Sub Start()
         Dim program = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TistoryStub.exe")
         service = Process.Start(New ProcessStartInfo("mono", """" & program & """ " & Port & " """ & Storage & """") With {.UseShellExecute = False})
         For attempt = 1 To 100
@@ -45,9 +45,13 @@ Public Class StandIn
 
     ''' <summary>Stops and starts the stand-in: the sessions that it gave out are gone.</summary>
     Public Sub Restart()
+        [Stop]()
+        Start()
+    End Sub
+
+    Public Sub [Stop]()
         service.Kill()
         service.WaitForExit()
-        Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
