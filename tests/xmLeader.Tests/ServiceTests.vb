@@ -30,9 +30,9 @@ Public Class ServiceTests
         Return text
     End Function
 
-    ''' <summary>Signs in as the account with two blogs; returns the text of the message box shown, if any.</summary>
-    Private Shared Function SignIn(ByVal form As Form1, ByVal password As String) As String
-        form.txtID.Text = "demo@example.com"
+    ''' <summary>Signs in, by default as the account with two blogs; returns the text of the message box shown, if any.</summary>
+    Private Shared Function SignIn(ByVal form As Form1, ByVal password As String, Optional ByVal email As String = "demo@example.com") As String
+        form.txtID.Text = email
         form.txtPW.Text = password
         Return Click(form.Button1)
     End Function
@@ -50,9 +50,7 @@ Public Class ServiceTests
     <Fact>
     Public Sub SigningInToAnAccountWithoutBlogsListsNone()
         Using form = WindowTests.Shown(Of Form1)()
-            form.txtID.Text = "empty@example.com"
-            form.txtPW.Text = "empty1234"
-            Assert.Null(Click(form.Button1))
+            Assert.Null(SignIn(form, "empty1234", "empty@example.com"))
             Assert.Empty(form.cmbList.Items)
             Assert.False(form.Button2.Enabled)
             Assert.True(form.Button1.Enabled)
