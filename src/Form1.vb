@@ -66,13 +66,13 @@ Public Class Form1
     ''' <summary>
     ''' The form has no border, so dragging anywhere on it moves the window.
     ''' </summary>
-    Private Sub frmCapture_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         bMove = True
         lX = e.X
         lY = e.Y
     End Sub
 
-    Private Sub frmCapture_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If bMove Then
 
             ' Shifting by the cursor's movement keeps the grabbed point under the pointer.
@@ -82,7 +82,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub frmCapture_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         bMove = False
         lX = 0
         lY = 0
@@ -95,26 +95,26 @@ Public Class Form1
 
     Private Sub Button1_Click() Handles Button1.Click
         Button1.Enabled = False
-        Dim arr As String = WRequest(My.Settings.TistoryRoot & "login/", "POST", "loginid=" & Uri.EscapeDataString(txtID.Text) & "&password=" & Uri.EscapeDataString(txtPW.Text))
+        Dim loginPage As String = WRequest(My.Settings.TistoryRoot & "login/", "POST", "loginid=" & Uri.EscapeDataString(txtID.Text) & "&password=" & Uri.EscapeDataString(txtPW.Text))
         Button2.Enabled = False
         cmbList.Items.Clear()
         ' The service answers a failed login by showing its login form again.
-        If InStr(arr, "LoginForm") <> 0 Then
+        If InStr(loginPage, "LoginForm") <> 0 Then
             MsgBox("이메일 또는 비밀번호가 잘못되었습니다.", MsgBoxStyle.Exclamation, "오류")
             Button1.Enabled = True
-        ElseIf InStr(arr, "An error occu") <> 0 Or InStr(arr, "my tistory") = 0 Then
-            MsgBox("인터넷 접속에 문제가있습니다. ." & arr, MsgBoxStyle.Exclamation, "오류")
+        ElseIf InStr(loginPage, "An error occu") <> 0 Or InStr(loginPage, "my tistory") = 0 Then
+            MsgBox("인터넷 접속에 문제가있습니다. ." & loginPage, MsgBoxStyle.Exclamation, "오류")
             Button1.Enabled = True
         Else
-            arr = Mid(arr, InStr(arr, "<h3>my tistory</h3>"))
+            loginPage = Mid(loginPage, InStr(loginPage, "<h3>my tistory</h3>"))
             ' Cuts at the first "</ul>" so that only links in the list under the heading become
             ' blogs.
-            arr = Mid(arr, 1, InStr(arr, "</ul>"))
-            Do Until InStr(arr, "<a href=""http://") = 0
-                ' Adding 9 skips the nine characters of `<a href="`, so arr now starts at the blog
-                ' address itself.
-                arr = Mid(arr, InStr(arr, "<a href=""http://") + 9)
-                Dim blogAddress As String = Mid(arr, 1, InStr(arr, ">") - 2)
+            loginPage = Mid(loginPage, 1, InStr(loginPage, "</ul>"))
+            Do Until InStr(loginPage, "<a href=""http://") = 0
+                ' Adding 9 skips the nine characters of `<a href="`, so loginPage now starts at the
+                ' blog address itself.
+                loginPage = Mid(loginPage, InStr(loginPage, "<a href=""http://") + 9)
+                Dim blogAddress As String = Mid(loginPage, 1, InStr(loginPage, ">") - 2)
                 cmbList.Items.Add(blogAddress)
                 ' Button2 is only enabled once at least one blog address is found.
                 Button2.Enabled = True
@@ -129,7 +129,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim fil As String = ""
+        Dim uploadPage As String = ""
 
         hwrequest = DirectCast(WebRequest.Create(cmbList.Text & "admin/skin/upload/"), HttpWebRequest)
         hwrequest.AllowAutoRedirect = True
@@ -143,24 +143,24 @@ Public Class Form1
 
             If hwresponse.StatusCode = HttpStatusCode.OK Then
                 Dim responseStream As StreamReader = New StreamReader(hwresponse.GetResponseStream)
-                fil = responseStream.ReadToEnd()
+                uploadPage = responseStream.ReadToEnd()
             End If
             hwresponse.Close()
         Catch ex As WebException
-            ' A timeout or an error status leaves fil empty, so the message below is shown.
+            ' A timeout or an error status leaves uploadPage empty, so the message below is shown.
         End Try
 
         ' Without the skin folder URL nothing can be uploaded, so the program ends here.
-        If InStr(fil, "http://cfs.tistory.com/custom/blog/") = 0 Then
+        If InStr(uploadPage, "http://cfs.tistory.com/custom/blog/") = 0 Then
             MsgBox("통신 오류입니다. 잠시후 다시시도해주세요", MsgBoxStyle.Critical, "에러")
             End
         End If
 
-        fil = Mid(fil, InStr(fil, "http://cfs.tistory.com/custom/blog/"))
+        uploadPage = Mid(uploadPage, InStr(uploadPage, "http://cfs.tistory.com/custom/blog/"))
         ' "/skin/" is six characters, so adding 5 keeps the text up to and including its final
         ' slash. LOC therefore ends in "/skin/".
-        fil = Mid(fil, 1, InStr(fil, "/skin/") + 5)
-        LOC = fil
+        uploadPage = Mid(uploadPage, 1, InStr(uploadPage, "/skin/") + 5)
+        LOC = uploadPage
         pMain.Visible = True
         pLogin.Visible = False
 
@@ -179,7 +179,7 @@ Public Class Form1
         ' Hex ticks give a new file name on each upload.
         Dim fName As String = DateTime.Now.Ticks.ToString("x") & ".xml"
         Dim cnt As Int64
-        Dim tmp As String
+        Dim attachmentName As String
         Dim trackList As String = "<!-- GENERATED BY XmLeadeR url:sampleblog.example -->" & vbNewLine & "<playlist version=""1"">" & vbNewLine & "<trackList>"
 
         Do While InStr(XML, "[##_1N|") <> 0
@@ -187,10 +187,10 @@ Public Class Form1
             ' Skips the seven-character marker. The text up to the next "|" is the attachment file
             ' name: "[##_1N|a.mp3|..." gives "a.mp3".
             XML = Mid(XML, InStr(XML, "[##_1N|") + 7)
-            tmp = Mid(XML, 1, InStr(XML, "|") - 1)
+            attachmentName = Mid(XML, 1, InStr(XML, "|") - 1)
             ' track_set holds the per-track template and sits outside the 618x518 client area.
             ' Tracks are numbered from 1 in marker order. With no markers, the trackList is empty.
-            trackList = trackList & Replace(Replace(track_set.Text, "##_NUM_##", cnt), "##_LOC_##", cmbList.Text & "attachment/" & tmp)
+            trackList = trackList & Replace(Replace(track_set.Text, "##_NUM_##", cnt), "##_LOC_##", cmbList.Text & "attachment/" & attachmentName)
         Loop
         trackList = trackList & "</trackList>" & vbNewLine & "</playlist>"
 
@@ -244,7 +244,7 @@ Public Class Form1
 
 
         Dim response As WebResponse = Nothing
-        Dim responsedf As String = ""
+        Dim responseText As String = ""
         Try
             Using requestStream As IO.Stream = hwrequest.GetRequestStream()
                 Dim pData As Byte() = ms.ToArray()
@@ -258,7 +258,7 @@ Public Class Form1
 
             Using responseRaw As IO.Stream = response.GetResponseStream()
                 Using responseReader = New IO.StreamReader(responseRaw)
-                    responsedf = responseReader.ReadToEnd()
+                    responseText = responseReader.ReadToEnd()
 
                 End Using
             End Using
@@ -269,7 +269,7 @@ Public Class Form1
 
         ' Any response without "error":true counts as success. The file is then expected under the
         ' skin folder's images path.
-        If InStr(responsedf, """error"":true") = 0 Then
+        If InStr(responseText, """error"":true") = 0 Then
             txtLink.Text = LOC & "images/" & fName
         Else
             MsgBox("업로드에 오류가 발생하였습니다.", MsgBoxStyle.Information, "ERROR")
@@ -281,7 +281,7 @@ Public Class Form1
         Clipboard.SetText(txtLink.Text)
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLink.TextChanged
+    Private Sub txtLink_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLink.TextChanged
 
     End Sub
 
