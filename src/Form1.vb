@@ -27,7 +27,7 @@ Public Class Form1
     ''' status gives an empty string. Every request shares cookieJar, so the login session carries
     ''' over to later calls.
     ''' </summary>
-    Public Function WRequest(ByVal URL As String, ByVal method As String, ByVal POSTdata As String) As [String]
+    Public Function WRequest(ByVal URL As String, ByVal method As String, ByVal POSTdata As String) As String
         Dim responseData As String = String.Empty
         Dim hwresponse As HttpWebResponse
 
@@ -198,7 +198,6 @@ Public Class Form1
         ' Each separator starts with a newline, so the part written before it ends cleanly before
         ' the boundary line.
         Dim beginBoundary As Byte() = Encoding.ASCII.GetBytes(System.Environment.NewLine & "--" & boundary & System.Environment.NewLine)
-        Dim filename As String = fName
         ' The session cookie saved by the login request is also sent in the query string.
         hwrequest = DirectCast(WebRequest.Create(cmbList.Text & "admin/skin/uploadFiles.php?TSSESSION=" & cookies("TSSESSION").Value), HttpWebRequest)
         hwrequest.ContentType = "multipart/form-data; boundary=" & boundary
@@ -224,7 +223,7 @@ Public Class Form1
         ms.Write(beginBoundary, 0, beginBoundary.Length)
 
         Dim headerTemplate As String = "Content-Disposition: form-data; name=""{0}""; filename=""{1}""{2}Content-Type: {3}{2}{2}"
-        Dim header As String = String.Format(headerTemplate, "Filedata", filename, System.Environment.NewLine, "application/octet-stream")
+        Dim header As String = String.Format(headerTemplate, "Filedata", fName, System.Environment.NewLine, "application/octet-stream")
         Dim headerbytes As Byte() = System.Text.Encoding.UTF8.GetBytes(header)
         ms.Write(headerbytes, 0, headerbytes.Length)
 
@@ -239,8 +238,7 @@ Public Class Form1
         Dim endBoundary As Byte() = Encoding.ASCII.GetBytes(System.Environment.NewLine & "--" & boundary & "--" & System.Environment.NewLine)
         ms.Write(endBoundary, 0, endBoundary.Length)
 
-        Dim dataLength As Long = ms.Length
-        hwrequest.ContentLength = dataLength
+        hwrequest.ContentLength = ms.Length
 
 
         Dim response As WebResponse = Nothing
